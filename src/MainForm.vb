@@ -130,7 +130,8 @@ Public Class MainForm
 		btnCancel.Enabled = True
 
 		'call vmdiskmanager to do the work
-		Dim stFileName As String = "C:\Program Files\VMware\VMware Workstation\vmware-vdiskmanager.exe"
+		Dim stFolder As String = If(Environment.GetEnvironmentVariable("VMWARE_WORKSTATION_DIR"), "C:\Program Files\VMware\VMware Workstation\")
+		Dim stFileName As String = IO.Path.Combine(stFolder, "vmware-vdiskmanager.exe")
 		Dim stFullCommand As String = ""
 
 		Me.Cursor = Cursors.AppStarting
@@ -139,7 +140,7 @@ Public Class MainForm
 		diskProcess = New Proc.ProcessCaller(Me)
 
 		diskProcess.FileName = stFullCommand & stFileName
-		diskProcess.WorkingDirectory = "C:\Program Files\VMware\VMware Workstation\"
+		diskProcess.WorkingDirectory = stFolder
 		' For 20 this gives -x 20GB "<path>". The quotes keep a path with spaces as one
 		' argument.
 		diskProcess.Arguments = "-x " & newSize.ToString() & "GB """ & lblDest.Text & """"
