@@ -30,7 +30,7 @@ Namespace Global.Proc
 		Public Event Cancelled As EventHandler
 
 		Private ReadOnly target As ComponentModel.ISynchronizeInvoke
-		Private process As Process
+		Private running As Process
 
 		Public Sub New(target As ComponentModel.ISynchronizeInvoke)
 			Me.target = target
@@ -46,7 +46,7 @@ Namespace Global.Proc
 		Public Sub Cancel()
 			cancelledFlag = True
 			Try
-				If process IsNot Nothing Then process.Kill()
+				If running IsNot Nothing Then running.Kill()
 			Catch
 				' It has ended already.
 			End Try
@@ -60,16 +60,16 @@ Namespace Global.Proc
 				info.CreateNoWindow = True
 				info.RedirectStandardOutput = True
 				info.RedirectStandardError = True
-				process = Process.Start(info)
+				running = Process.Start(info)
 				If cancelledFlag Then Cancel()
 
-				Dim errorReader As New Threading.Thread(Sub() ReadLines(process.StandardError, True))
+				Dim errorReader As New Threading.Thread(Sub() ReadLines(running.StandardError, True))
 				errorReader.IsBackground = True
 				errorReader.Start()
-				ReadLines(process.StandardOutput, False)
+				ReadLines(running.StandardOutput, False)
 				errorReader.Join()
-				process.WaitForExit()
-				failedFlag = process.ExitCode <> 0
+				running.WaitForExit()
+				failedFlag = running.ExitCode <> 0
 			Catch
 				' The program could not be started.
 				failedFlag = True
