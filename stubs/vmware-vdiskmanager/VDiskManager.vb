@@ -16,11 +16,13 @@ Module VDiskManager
 		Dim lines As String() = IO.File.ReadAllLines(args(2))
 		Dim capacity As Long = 0
 		Dim last As Integer = -1
+		Dim lastExtent As Text.RegularExpressions.Match = Nothing
 		For i As Integer = 0 To lines.Length - 1
 			Dim m = extentLine.Match(lines(i))
 			If m.Success Then
 				capacity += Long.Parse(m.Groups(2).Value)
 				last = i
+				lastExtent = m
 			End If
 		Next
 		If last = -1 Then Return Fail("The disk " & args(2) & " has no extent.")
@@ -29,7 +31,6 @@ Module VDiskManager
 		Dim newSectors As Long = newSize * 1024 * 1024 * 1024 \ 512
 		If newSectors <= capacity Then Return Fail("The new size must be larger than the disk's " & capacity * 512 & " bytes.")
 
-		Dim lastExtent = extentLine.Match(lines(last))
 		lines(last) = lastExtent.Groups(1).Value & (Long.Parse(lastExtent.Groups(2).Value) + newSectors - capacity) & lastExtent.Groups(3).Value
 		For percent As Integer = 0 To 100 Step 10
 			Console.Write("  Grow: " & percent & "% done." & vbCr)
