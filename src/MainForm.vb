@@ -92,7 +92,7 @@ Public Class MainForm
 		For Each dropped_file As String In s
 			lblDest.Text = dropped_file
 			openFileDialog1.FileName = dropped_file
-			BtnSelectDestClick(Nothing, Nothing)
+			showChangeSizeButton()
 			Exit For
 		Next dropped_file
 

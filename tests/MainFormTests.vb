@@ -131,13 +131,16 @@ Public Class MainFormTests
 	End Sub
 
 	<Fact>
-	Public Sub DroppedDiskIsChosenInTheDialogAndASizeEnablesChangeSize()
-		OpenTheDialogWhenItShows()
+	Public Sub DroppedDiskIsTakenAndASizeEnablesChangeSizeAndTheDialogOpensOnIt()
 		form.lblDestDrop(Nothing, Dropping(New DataObject(DataFormats.FileDrop, New String() {disk, "other.vmdk"})))
 		Assert.Equal(disk, Find("lblDest").Text)
 		Assert.False(Find("btnChangeSize").Enabled)
 		Find("txtNewSize").Text = "5"
 		Assert.True(Find("btnChangeSize").Enabled)
+		Find("lblDest").Text = ""
+		OpenTheDialogWhenItShows()
+		CType(Find("btnSelectDest"), Button).PerformClick()
+		Assert.Equal(disk, Find("lblDest").Text)
 	End Sub
 
 	<Fact>
