@@ -132,14 +132,13 @@ Public Class MainForm
 		'call vmdiskmanager to do the work
 		Dim stFolder As String = If(Environment.GetEnvironmentVariable("VMWARE_WORKSTATION_DIR"), "C:\Program Files\VMware\VMware Workstation\")
 		Dim stFileName As String = IO.Path.Combine(stFolder, "vmware-vdiskmanager.exe")
-		Dim stFullCommand As String = ""
 
 		Me.Cursor = Cursors.AppStarting
 		btnChangeSize.Enabled = False
 
 		diskProcess = New Proc.ProcessCaller(Me)
 
-		diskProcess.FileName = stFullCommand & stFileName
+		diskProcess.FileName = stFileName
 		diskProcess.WorkingDirectory = stFolder
 		' For 20 this gives -x 20GB "<path>". The quotes keep a path with spaces as one
 		' argument.
