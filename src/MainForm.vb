@@ -59,7 +59,7 @@ Public Class MainForm
 		ProgressBar1.Visible = False
 
 		' Cancelled takes precedence over failed, and failed over completed.
-		If sender.cancelledflag Then
+		If sender.cancelledFlag Then
 			StatusLabel1.Text = "User Cancelled"
 		ElseIf sender.failedFlag Then
 			StatusLabel1.Text = "Operation Failed"
